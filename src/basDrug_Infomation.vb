@@ -56,7 +56,7 @@ Module basDrug_Infomation
         sb.Capacity = 256
 
         '医院情報を取得する。
-        Dim strFileName As String = Get_AppPath2() & "\Drug_infomation.ini"
+        Dim strFileName As String = Get_AppPath2() & "\Drug_Infomation.ini"
         'ユーザー名
         ret = GetPrivateProfileString(Section, "UserName", "", sb, sb.Capacity, strFileName)
         strUserName = sb.ToString
@@ -76,6 +76,8 @@ Module basDrug_Infomation
         '印刷結果の保存先を取得
         ret = GetPrivateProfileString(Section, "SaveForderName", "", sb, sb.Capacity, strFileName)
         strSaveForderName = sb.ToString
+        ret = GetPrivateProfileString(Section, "MasterUrl", strMasterUrl, sb, sb.Capacity, strFileName)
+        strMasterUrl = sb.ToString
 
         Cursor.Current = Cursors.Default
 

@@ -323,7 +323,7 @@ Public Class frmMain
 
 	Private Sub mnuMasterChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMasterChange.Click
 		Dim intRtn As Integer
-		intRtn = CInt(Master_ALL_Change())
+		intRtn = Val(Master_ALL_Change())
 	End Sub
 
 	Private Sub mnuMasterGeneric_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMasterGeneric.Click
