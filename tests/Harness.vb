@@ -54,13 +54,13 @@ Friend Module Harness
     ''' A Dynamics data file from the schema: patient 123 (昭和45年1月2日生) with visits 30 and 10 days
     ''' ago and today; the 10-day visit has two drugs and a usage row.
     ''' </summary>
-    Friend Function MakeDyna(Optional ByVal strName As String = "dyna.mdb") As String
+    Friend Function MakeDyna(Optional ByVal strName As String = "dyna.mdb", Optional ByVal strPatient As String = "山田 太郎") As String
         Dim strFile = AppFile(strName)
         Dim strDay30 = Date.Today.AddDays(-30).ToString("yyyy/MM/dd")
         Dim strDay10 = Date.Today.AddDays(-10).ToString("yyyy/MM/dd")
         IO.File.Delete(strFile)
         RunSql(strFile, IO.File.ReadAllText(AppFile("Dynamics.sql")) & "
-INSERT INTO 患者マスター VALUES (123, '山田 太郎', 'ヤマダ タロウ', 1, '昭和', 45, 1, 2);
+INSERT INTO 患者マスター VALUES (123, '" & strPatient & "', 'ヤマダ タロウ', 1, '昭和', 45, 1, 2);
 INSERT INTO 受診 VALUES (123, 1, '" & strDay30 & "'), (123, 2, '" & strDay10 & "'), (123, 3, '" & Today & "');
 INSERT INTO 受診投薬 VALUES (123, 1, 1, 'D2', 1, 'T', 0), (123, 1, 2, 'Y1', 7, '', 0),
     (123, 2, 1, 'D1', 3, '錠', 0), (123, 2, 2, 'D3', 2, '枚', 1), (123, 2, 3, 'Y1', 14, '', 0),
@@ -69,6 +69,27 @@ INSERT INTO 薬マザー VALUES ('D1', 620000001, 'ロキソニン錠６０ｍ�
     ('D2', 620000002, 'デパス錠０．５ｍｇ', '錠', '117906200001'), ('D3', 620000003, 'モーラステープ', '枚', ''),
     ('Y1', 0, '１日３回毎食後', '', '');")
         Return strFile
+    End Function
+
+    ''' <summary>The local masters that a search joins, and one doctor.</summary>
+    Friend Const MasterSql As String = "
+INSERT INTO 薬品一般名 VALUES ('114901700', 'ロキソプロフェンナトリウム', NULL, 'Loxoprofen Sodium', '60mg', 1, '錠'),
+    ('117906200', 'エチゾラム', NULL, 'Etizolam', '0.5mg', 1, '錠');
+INSERT INTO 服用方法 VALUES ('Y1', '１日３回毎食後', '3 times a day after meals', NULL);
+INSERT INTO 向精神薬 VALUES ('117906200001', 'デパス錠０．５ｍｇ', 'Depas 0.5mg', 'ﾃﾞﾊﾟｽ');
+INSERT INTO 医師名 VALUES ('佐藤 一郎', 'Ichiro Sato', 'sato@example.jp');"
+
+    ''' <summary>The main window started on the masters and a Dynamics data file already set.</summary>
+    Friend Function StartWithData(Optional ByVal strIni As String = "") As frmMain
+        ResetAppDir(MasterSql)
+        WritePrivateProfileString("Dynamics", "DataFile", MakeDyna(), AppFile(Get_AppExeName2() & ".ini"))
+        IO.File.WriteAllText(AppFile("Drug_Infomation.ini"), strIni, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        StartMain()
+        Return MainForm
+    End Function
+
+    Friend Function GridRows(ByVal dgv As DataGridView) As String()
+        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) "" & c.Value))).ToArray
     End Function
 
     Friend Function Find(Of T As Control)(ByVal parent As Control, ByVal strText As String) As T
@@ -99,7 +120,9 @@ INSERT INTO 薬マザー VALUES ('D1', 620000001, 'ロキソニン錠６０ｍ�
                                  last = top
                                  Dim msg = top.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                                  seen.Add(top.Text & "|" & If(msg Is Nothing, "", msg.GetValue(top)))
-                                 If seen.Count <= answers.Length Then answers(seen.Count - 1)(top) Else top.Close()
+                                 Dim answer = If(seen.Count <= answers.Length, answers(seen.Count - 1), Sub(f As Form) f.Close())
+                                 ' Answered after this tick, so that the timer still ticks in a window the answer opens.
+                                 top.BeginInvoke(New Action(Sub() answer(top)))
                              End Sub
         tmr.Start()
         Try
