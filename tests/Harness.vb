@@ -52,7 +52,7 @@ Friend Module Harness
 
     ''' <summary>
     ''' A Dynamics data file from the schema: patient 123 (昭和45年1月2日生) with visits 30 and 10 days
-    ''' ago and today; the 10-day visit has two drugs and a usage row.
+    ''' ago and today, the 10-day visit with two drugs and a usage row; patient 124 with a usage row alone.
     ''' </summary>
     Friend Function MakeDyna(Optional ByVal strName As String = "dyna.mdb", Optional ByVal strPatient As String = "山田 太郎") As String
         Dim strFile = AppFile(strName)
@@ -60,9 +60,11 @@ Friend Module Harness
         Dim strDay10 = Date.Today.AddDays(-10).ToString("yyyy/MM/dd")
         IO.File.Delete(strFile)
         RunSql(strFile, IO.File.ReadAllText(AppFile("Dynamics.sql")) & "
-INSERT INTO 患者マスター VALUES (123, '" & strPatient & "', 'ヤマダ タロウ', 1, '昭和', 45, 1, 2);
-INSERT INTO 受診 VALUES (123, 1, '" & strDay30 & "'), (123, 2, '" & strDay10 & "'), (123, 3, '" & Today & "');
-INSERT INTO 受診投薬 VALUES (123, 1, 1, 'D2', 1, 'T', 0), (123, 1, 2, 'Y1', 7, '', 0),
+INSERT INTO 患者マスター VALUES (123, '" & strPatient & "', 'ヤマダ タロウ', 1, '昭和', 45, 1, 2),
+    (124, '中村 花子', 'ナカムラ ハナコ', 2, '平成', 2, 3, 4);
+INSERT INTO 受診 VALUES (123, 1, '" & strDay30 & "'), (123, 2, '" & strDay10 & "'), (123, 3, '" & Today & "'),
+    (124, 4, '" & strDay10 & "');
+INSERT INTO 受診投薬 VALUES (123, 1, 1, 'D2', 1, 'T', 0), (123, 1, 2, 'Y1', 7, '', 0), (124, 4, 1, 'Y1', 7, '', 0),
     (123, 2, 1, 'D1', 3, '錠', 0), (123, 2, 2, 'D3', 2, '枚', 1), (123, 2, 3, 'Y1', 14, '', 0),
     (123, 3, 1, 'D1', 9, '錠', 0);
 INSERT INTO 薬マザー VALUES ('D1', 620000001, 'ロキソニン錠６０ｍｇ', '錠', '114901700001'),
