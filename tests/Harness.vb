@@ -163,6 +163,7 @@ INSERT INTO 医師名 VALUES ('佐藤 一郎', 'Ichiro Sato', 'sato@example.jp')
             f.Close()
         Next
         Global.Drug_Infomation_Dyna.My.MyProject.Forms.frmMain = Nothing
+        Global.Drug_Infomation_Dyna.My.MyProject.Forms.frmDynaSetting = Nothing
         DynaConn = Nothing
         DynaDataRdr = Nothing
     End Sub

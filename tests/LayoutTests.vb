@@ -33,7 +33,11 @@ Public Class LayoutTests
 
         dgv2.Columns.RemoveAt(2)
         Assert.Equal(0, SaveColInfo(dgv2))
-        Assert.Equal(-1, SetColInfo(MakeGrid()))
+        Dim dgv3 = MakeGrid()
+        Assert.Equal(-1, SetColInfo(dgv3))
+        For Each d In {dgv, dgv2, dgv3}
+            d.FindForm.Close()
+        Next
     End Sub
 
 End Class

@@ -28,7 +28,8 @@ Public Class LicenceTests
         intFreeDay = 30
         SetFirstDay(31)
 
-        Dim seen = Answering(Sub() Call New frmKaniPass().ShowDialog(),
+        Dim frmPass As New frmKaniPass
+        Dim seen = Answering(Sub() frmPass.ShowDialog(),
                              Sub(f)
                                  Dim frm = CType(f, frmKaniPass)
                                  blnTrial = frm.cmdTrial.Enabled
@@ -38,6 +39,8 @@ Public Class LicenceTests
                              End Sub,
                              Click("OK"),
                              Click("終了(&X)"))
+        frmPass.Dispose()
+        CloseMain()
 
         Assert.False(blnTrial)
         Assert.Equal("試用期間の残りは 0 日です。", strDays)
