@@ -38,6 +38,8 @@ Module basDrug_Infomation_Dyna
                         wGenju = "S"
                     ElseIf DynaDataRdr.Item("年号").ToString = "平成" Then
                         wGenju = "H"
+                    ElseIf DynaDataRdr.Item("年号").ToString = "令和" Then
+                        wGenju = "R"
                     End If
                     strNowPatientBirth = wGenju & DynaDataRdr.Item("生年").ToString + "/" _
                                          + DynaDataRdr.Item("月").ToString + "/" + DynaDataRdr.Item("日").ToString

@@ -5,13 +5,9 @@
 '=========================================================
 Namespace System.Data.SqlServerCe
 
-    <Flags()>
     Public Enum ResultSetOptions
         None = 0
-        Updatable = 1
         Scrollable = 2
-        Sensitive = 4
-        Insensitive = 8
     End Enum
 
     Public Class SqlCeConnection

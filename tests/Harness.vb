@@ -61,7 +61,7 @@ Friend Module Harness
         IO.File.Delete(strFile)
         RunSql(strFile, IO.File.ReadAllText(AppFile("Dynamics.sql")) & "
 INSERT INTO 患者マスター VALUES (123, '" & strPatient & "', 'ヤマダ タロウ', 1, '昭和', 45, 1, 2),
-    (124, '中村 花子', 'ナカムラ ハナコ', 2, '平成', 2, 3, 4);
+    (124, '中村 花子', 'ナカムラ ハナコ', 2, '令和', 2, 3, 4);
 INSERT INTO 受診 VALUES (123, 1, '" & strDay30 & "'), (123, 2, '" & strDay10 & "'), (123, 3, '" & Today & "'),
     (124, 4, '" & strDay10 & "');
 INSERT INTO 受診投薬 VALUES (123, 1, 1, 'D2', 1, 'T', 0), (123, 1, 2, 'Y1', 7, '', 0), (124, 4, 1, 'Y1', 7, '', 0),

@@ -70,6 +70,7 @@ Public Class PrintTests
             frm.txtSCode.Text = "124"
             frm.cmdSearch.PerformClick()
             Assert.Equal("ﾅｶﾑﾗ ﾊﾅｺ", frm.lbKana.Text)
+            Assert.Equal("R2/03/04", frm.lbBirthDay.Text)
             seen.AddRange(Answering(Sub() frm.cmdPrint.PerformClick()))
             frm.txtSCode.Text = "123"
             frm.cmdSearch.PerformClick()
