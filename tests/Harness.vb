@@ -120,6 +120,7 @@ INSERT INTO 医師名 VALUES ('佐藤 一郎', 'Ichiro Sato', 'sato@example.jp')
                                  Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
                                  If top Is Nothing OrElse top Is last Then Exit Sub
                                  last = top
+                                 ' Mono's message box keeps its text in this field.
                                  Dim msg = top.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                                  seen.Add(top.Text & "|" & If(msg Is Nothing, "", msg.GetValue(top)))
                                  Dim answer = If(seen.Count <= answers.Length, answers(seen.Count - 1), Sub(f As Form) f.Close())
