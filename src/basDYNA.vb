@@ -134,6 +134,8 @@ Module basDYNA
             Execute_Query_Dyna = 0
         Catch exp As Exception
             Execute_Query_Dyna = -1
+            ' No reader is left from an earlier query, so callers see no rows.
+            DynaDataRdr = Nothing
             ' The error goes only to the debug output; callers see just -1.
             System.Diagnostics.Debug.Print(exp.Message)
         Finally

@@ -43,11 +43,11 @@ Public Module basDataGridView
                 objDgv.Columns(lngCtr).DisplayIndex = ColW.DisplayIndex(lngCtr)
             Next
 
-            If Not ioFileStream Is Nothing Then ioFileStream.Close()
-
         Catch exp As System.Exception
             ' Failures are not shown to the user; only the -1 return reports them.
             lngRet = -1
+        Finally
+            If Not ioFileStream Is Nothing Then ioFileStream.Close()
         End Try
 
         SetColInfo = lngRet

@@ -23,7 +23,7 @@ Module basDrug_Infomation
     '=========================================================
     'マスタ保存場所　
     '=========================================================
-    Public strMasterUrl As String = "http://master.example/products/for_doctor/kaigai/master/"
+    Public strMasterUrl As String = "https://master.example/products/for_doctor/kaigai/master/"
 
     '=========================================================
     '医師名検索関数
@@ -146,8 +146,12 @@ Module basDrug_Infomation
                 If strERRCode.Length = 0 Then
                     'Zipファイル解凍
                     rtn = unZip_File(strLocalName, Get_AppPath2(), "ZIP_PASSWORD")
-                    'マスタ更新処理関数
-                    rtn = Master_Update_Generic2()
+                    If rtn = 0 Then
+                        'マスタ更新処理関数
+                        rtn = Master_Update_Generic2()
+                    Else
+                        MessageBox.Show("解凍できません。", "一般名マスタ更新", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    End If
                     Cursor.Current = Cursors.Default
                     If rtn = 0 Then
                         MessageBox.Show("更新作業を完了しました。", "一般名マスタ更新", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -167,6 +171,7 @@ Module basDrug_Infomation
         Catch ex As Exception
 
             intCheck = -1
+            MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         End Try
         Cursor.Current = Cursors.Default
@@ -199,7 +204,8 @@ Module basDrug_Infomation
                 .Connection = sqlCEConn
             End With
 
-            'テーブルのクリア
+            'テーブルのクリア（読込みと合わせて一つのトランザクション）
+            sqlCECmd.Transaction = sqlCEConn.BeginTransaction()
             sqlCECmd.CommandText = "DELETE FROM 薬品一般名"
             ff = sqlCECmd.ExecuteNonQuery
 
@@ -239,6 +245,7 @@ Module basDrug_Infomation
                 Application.DoEvents()
             End While
             sqlCECmd.Parameters.Clear()
+            sqlCECmd.Transaction.Commit()
 
             ff = DB_Close_Compact()
             Cursor.Current = Cursors.Default
@@ -247,6 +254,8 @@ Module basDrug_Infomation
             System.IO.File.Delete(strLocalname)
         Catch ex As Exception
             sqlCECmd.Parameters.Clear()
+            '確定していない変更は閉じると取り消される
+            ff = DB_Close_Compact()
             reader.Dispose()
             System.IO.File.Delete(strLocalname)
             Cursor.Current = Cursors.Default

@@ -118,6 +118,7 @@ Module basDrug_Infomation_Dyna
                 intSgn_gairiyou = 0
                 strWKuBun = "21"
                 strWCalc2 = "NULL"
+                strWEffect = ""
 
                 Debug.Print(DynaDataRdr.Item("外用").ToString())
                 If DynaDataRdr.Item("外用").ToString() = "True" Then
@@ -131,19 +132,20 @@ Module basDrug_Infomation_Dyna
 
                 If DynaDataRdr.Item("厚生省コードB").ToString().Length >= 12 Then
                     strWUCode = DynaDataRdr.Item("厚生省コードB").ToString()
-                    strWUCode9 = strWUCode.Substring(0, 9)
+                    strWUCode9 = "'" & strWUCode.Substring(0, 9) & "'"
                 Else
                     strWUCode = DynaDataRdr.Item("薬コード").ToString()
                     strWUCode9 = "NULL"
                 End If
 
                 If DynaDataRdr.Item("区分").ToString().Length > 0 Then
-                    strWZai = DynaDataRdr.Item("区分").ToString()
+                    strWZai = "'" & DynaDataRdr.Item("区分").ToString() & "'"
                 Else
                     strWZai = "NULL"
                 End If
                 '---数量
                 strWHensu = DynaDataRdr.Item("数量").ToString()
+                If strWHensu.Length = 0 Then strWHensu = "NULL"
 
                 If DynaDataRdr.Item("厚生省コード").ToString() = "0" Then
                     strWUCode = DynaDataRdr.Item("薬コード").ToString()
@@ -164,12 +166,12 @@ Module basDrug_Infomation_Dyna
                         "'" & i.ToString().Trim() & "'," & _
                         strWKuBun & "," & _
                         "'" & strWUCode & "'," & _
-                        "'" & strWUCode9 & "'," & _
+                        strWUCode9 & "," & _
                         "'" & Replace(strWEffect, "'", "''") & "'," & _
                         "'" & strNowSyohoDay & "'," & _
                         strWHensu & "," & _
                         strWCalc & "," & _
-                        strWCalc2 & ",'" & strWZai & "')"
+                        strWCalc2 & "," & strWZai & ")"
 
                     lngRecCount = Put_Drug2WorkFile_Compact(strWrecinsert & strWrecinsert2 & strWrecinsert3)
                 End If

@@ -98,7 +98,7 @@ Public Class frmMain
 
 		If lbDay.Text.Length > 0 Then
 			strDay = ""
-			strCode = Me.txtSCode.Text
+			strCode = strNowPatientCode
 			strDay = Get_ZenkaiSyohoDay(strCode, Me.lbDay.Text)
 			If strDay.Length > 0 Then
 				strDay = strDay.Replace("0:00:00", "")
@@ -233,7 +233,7 @@ Public Class frmMain
 			Next
 
 		Catch ex As Exception
-			If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+			If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
 				MessageBox.Show("Dynamicsに接続できません。" _
 							, "ORCA接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				DynaConnOpen = False
@@ -278,7 +278,7 @@ Public Class frmMain
 			frmHostSetting = Nothing
 
 		Catch ex As Exception
-			If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+			If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
 				DynaConnOpen = False
 			Else
 				System.Windows.Forms.MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -122,9 +122,10 @@ Public Class frmSeishinD
 
             Try
                 iRet = DB_Open_Compact()
+                sqlCECmd.Transaction = sqlCEConn.BeginTransaction()
 
-                ' The whole table is cleared first and then rebuilt from the grid, so the grid
-                ' must hold every drug to keep, not just edited ones.
+                ' The whole table is cleared first and then rebuilt from the grid, in one
+                ' transaction, so the grid must hold every drug to keep, not just edited ones.
                 myInsert_Into = "DELETE FROM 向精神薬"
                 iRet = Execute_Query_Compact2(myInsert_Into, 0)
 
@@ -177,8 +178,8 @@ Public Class frmSeishinD
 
                                 iRet = Execute_Query_Compact2(myInsert_Into & myValues, 0)
 
-                                ' Nothing here restores the deleted list, so rows inserted before
-                                ' the failing one stay and later rows are not written.
+                                ' The deleted list and the rows inserted before the failing one
+                                ' are rolled back when the connection closes.
                                 If iRet = -1 Then
                                     MessageBox.Show("データが保存できません。", "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                     Exit Function
@@ -186,6 +187,7 @@ Public Class frmSeishinD
                             End If
                         Next
                     End With
+                    sqlCECmd.Transaction.Commit()
                 Else
                     Cursor.Current = Cursors.Default
                     MessageBox.Show("現在の向精神薬マスタが削除できません。", "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -196,8 +198,10 @@ Public Class frmSeishinD
                 Cursor.Current = Cursors.Default
                 MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Function
+            Finally
+                ' Closing rolls back whatever was not committed.
+                iRet = DB_Close_Compact()
             End Try
-            iRet = DB_Close_Compact()
         End If
 
     End Function

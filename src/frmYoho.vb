@@ -112,8 +112,8 @@ Public Class frmYoho
 
     End Function
     ''' <summary>
-    ''' Deletes every row first, then inserts one row per grid line. Because of this, the grid must
-    ''' hold the complete new content of the table.
+    ''' Deletes every row first, then inserts one row per grid line, in one transaction. Because of
+    ''' this, the grid must hold the complete new content of the table.
     ''' </summary>
     Private Function Put_Data_Compact() As Integer
 
@@ -133,6 +133,7 @@ Public Class frmYoho
 
             Try
                 lngRet = DB_Open_Compact()
+                sqlCECmd.Transaction = sqlCEConn.BeginTransaction()
 
                 sqlst = "DELETE FROM 服用方法"
                 lngRet = Execute_Query_Compact2(sqlst, 0)
@@ -186,8 +187,8 @@ Public Class frmYoho
                                 strWRet = " Values (" & strwYoho & "," & strwEigo & "," & strwCode & "," & strwCode2 & ")"
 
                                 lngRet = Execute_Query_Compact2(sqlst & strWRet, 0)
-                                ' Only -1 counts as a failure; rows inserted before the failure
-                                ' stay in the table.
+                                ' Only -1 counts as a failure; the delete and the rows inserted
+                                ' before it are rolled back when the connection closes.
                                 If lngRet = -1 Then
                                     MessageBox.Show("データが保存できません。", _
                                                     "エラー発生", _
@@ -199,6 +200,7 @@ Public Class frmYoho
                         Next intCntr1
 
                     End With
+                    sqlCECmd.Transaction.Commit()
 
                 Else
                     Cursor.Current = Cursors.Default
@@ -215,10 +217,10 @@ Public Class frmYoho
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Warning)
                 Exit Function
+            Finally
+                ' Closing rolls back whatever was not committed.
+                lngRet = DB_Close_Compact()
             End Try
-
-            ' Reached only when the delete and every insert succeeded.
-            lngRet = DB_Close_Compact()
 
         End If
 

@@ -30,14 +30,32 @@ Namespace System.Data.SqlServerCe
             sqlConn.Open()
         End Sub
 
+        Public Function BeginTransaction() As SqlCeTransaction
+            Return New SqlCeTransaction(sqlConn.BeginTransaction())
+        End Function
+
+        '確定していないトランザクションは閉じると取り消される
         Public Sub Close()
             sqlConn.Close()
+        End Sub
+    End Class
+
+    Public Class SqlCeTransaction
+        Friend sqlTran As Mono.Data.Sqlite.SqliteTransaction
+
+        Friend Sub New(ByVal sqlTranW As Mono.Data.Sqlite.SqliteTransaction)
+            sqlTran = sqlTranW
+        End Sub
+
+        Public Sub Commit()
+            sqlTran.Commit()
         End Sub
     End Class
 
     Public Class SqlCeCommand
         Private sqlCmd As New Mono.Data.Sqlite.SqliteCommand
         Private sqlCeConn As SqlCeConnection
+        Private sqlCeTran As SqlCeTransaction
 
         Public Property CommandType As CommandType
             Get
@@ -64,6 +82,16 @@ Namespace System.Data.SqlServerCe
             Set(ByVal value As SqlCeConnection)
                 sqlCeConn = value
                 sqlCmd.Connection = value.sqlConn
+            End Set
+        End Property
+
+        Public Property Transaction As SqlCeTransaction
+            Get
+                Return sqlCeTran
+            End Get
+            Set(ByVal value As SqlCeTransaction)
+                sqlCeTran = value
+                sqlCmd.Transaction = value.sqlTran
             End Set
         End Property
 

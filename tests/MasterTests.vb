@@ -32,6 +32,10 @@ Public Class MasterTests
                                         End Sub)
             Assert.Equal({"Y1|１日３回毎食後|three times a day after meals|", "Y2|就寝前|at bedtime|B'1", "|||", "|||"}, strRows)
             Assert.Equal("1", QueryOne(AppFile("druginfo.sdf"), "SELECT COUNT(*) FROM 服用方法 WHERE 用法 IS NULL AND 診療コード IS NULL"))
+
+            ' With a key on 診療コード, a second Y1 fails its insert, and the table is kept as it was.
+            RunSql(AppFile("druginfo.sdf"), "CREATE UNIQUE INDEX 診療コード順 ON 服用方法 (診療コード)")
+            Assert.Equal(strRows, SaveAndReopen(frm.mnuMasterYoho, Sub(dgv) dgv.Rows(1).Cells(0).Value = "Y1"))
         Finally
             CloseMain()
         End Try
@@ -47,6 +51,10 @@ Public Class MasterTests
                                             dgv.Rows.Add("1124017F2", "ハルシオン", "", "ﾊﾙｼｵﾝ")
                                         End Sub)
             Assert.Equal({"117906200001|デパス錠０．５ｍｇ|Depas Tab. 0.5mg|ﾃﾞﾊﾟｽ", "1124017F2|ハルシオン||ﾊﾙｼｵﾝ", "|||"}, strRows)
+
+            ' With a key on マスタコード, a duplicate code fails its insert, and the table is kept as it was.
+            RunSql(AppFile("druginfo.sdf"), "CREATE UNIQUE INDEX マスタコード順 ON 向精神薬 (マスタコード)")
+            Assert.Equal(strRows, SaveAndReopen(frm.mnuMasterSeishinD, Sub(dgv) dgv.Rows(1).Cells(0).Value = "117906200001"))
         Finally
             CloseMain()
         End Try

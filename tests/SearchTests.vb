@@ -48,6 +48,10 @@ Public Class SearchTests
 
             Assert.Equal({"前の処方日を検索|前のデータはありません。"}, Answering(Sub() frm.cmdSearch2.PerformClick()))
             Assert.Equal(strDay30, frm.lbDay.Text)
+
+            ' A query that fails, here on a lost connection, finds no earlier day either.
+            DynaConn.Close()
+            Assert.Equal({"前の処方日を検索|前のデータはありません。"}, Answering(Sub() frm.cmdSearch2.PerformClick()))
         Finally
             CloseMain()
         End Try
