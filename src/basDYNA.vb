@@ -175,7 +175,7 @@ Module basDYNA
     Public Function Get_ZenkaiSyohoDay(ByVal strWCode As String, ByVal strWDay As String) As String
 
         Dim lngRet As Integer
-        Dim strwWREt As String = ""
+        Dim strWRet As String = ""
         Dim strSQL As String
         Dim strWSQL1 As String
         Dim strWSQL2 As String
@@ -204,7 +204,7 @@ Module basDYNA
             ' Only the first row, the latest date because of DESC, is used.
             Do While DynaDataRdr.Read() = True
 
-                strwWREt = DynaDataRdr("受診日").ToString
+                strWRet = DynaDataRdr("受診日").ToString
                 Exit Do
 
             Loop
@@ -213,7 +213,7 @@ Module basDYNA
         End If
 
 
-        Get_ZenkaiSyohoDay = strwWREt
+        Get_ZenkaiSyohoDay = strWRet
 
     End Function
 

@@ -1,6 +1,6 @@
 Module basDrug_Infomation_Dyna
     Public Function Dyna_Get_Patient_info() As Integer
-        Dim strWSQL, wGenju As String
+        Dim strWSQL, wGengo As String
         Dim lngRecCount As Integer
         Dyna_Get_Patient_info = 0
 
@@ -29,19 +29,19 @@ Module basDrug_Infomation_Dyna
                     Else
                         strNowPatientSex = "女"
                     End If
-                    wGenju = ""
+                    wGengo = ""
                     If DynaDataRdr.Item("年号").ToString = "明治" Then
-                        wGenju = "M"
+                        wGengo = "M"
                     ElseIf DynaDataRdr.Item("年号").ToString = "大正" Then
-                        wGenju = "T"
+                        wGengo = "T"
                     ElseIf DynaDataRdr.Item("年号").ToString = "昭和" Then
-                        wGenju = "S"
+                        wGengo = "S"
                     ElseIf DynaDataRdr.Item("年号").ToString = "平成" Then
-                        wGenju = "H"
+                        wGengo = "H"
                     ElseIf DynaDataRdr.Item("年号").ToString = "令和" Then
-                        wGenju = "R"
+                        wGengo = "R"
                     End If
-                    strNowPatientBirth = wGenju & DynaDataRdr.Item("生年").ToString + "/" _
+                    strNowPatientBirth = wGengo & DynaDataRdr.Item("生年").ToString + "/" _
                                          + DynaDataRdr.Item("月").ToString + "/" + DynaDataRdr.Item("日").ToString
                 End While
                 DynaDataRdr.Close()
@@ -61,26 +61,26 @@ Module basDrug_Infomation_Dyna
         Dim strWstrSqlOPの1 As String, strWstrSqlOPの2 As String
         Dim lngRecCount As Integer
         Dim strWrecinsert, strWrecinsert2, strWrecinsert3 As String
-        Dim strWCalc, strWKuBun As String, strWEffect As String
+        Dim strWCalc, strWKuBun As String, strWYakumei As String
         Dim strWCalc2, strWUCode9, strWUCode As String
-        Dim strWTime As String
-        Dim strWHensu As String
-        Dim intSgn_gairiyou As Integer
+        Dim strWBirth As String
+        Dim strWSuryo As String
+        Dim intSgn_gaiyou As Integer
         Dim strWZai As String
         Dim wstrOrderSQL As String, wstrWHERE As String, WstrSelect As String
 
         Put_Drug2WorkFile_Dyna = 0
         Dim i As Integer = 0
-        intSgn_gairiyou = 0
+        intSgn_gaiyou = 0
         strWKuBun = ""
         strWUCode = ""
         strWUCode9 = ""
-        strWEffect = ""
-        strWHensu = ""
+        strWYakumei = ""
+        strWSuryo = ""
         strWCalc = ""
         strWCalc2 = ""
         strWZai = ""
-        strWTime = basNetKyoutuu.Convert_Date_Wareki2YYYYMMDD2(strNowPatientBirth, 1)
+        strWBirth = basNetKyoutuu.Convert_Date_Wareki2YYYYMMDD2(strNowPatientBirth, 1)
 
         WstrSelect = "SELECT " &
             "受診投薬.カルテ番号, 受診投薬.順番, 薬マザー.厚生省コード, 薬マザー.薬名, 受診投薬.数量," &
@@ -101,7 +101,7 @@ Module basDrug_Infomation_Dyna
             "'" & strNowPatientCode & "'," & _
             "'" & Replace(strNowPatientkana, "'", "''") & "'," & _
             "'" & Replace(strNowPatientName, "'", "''") & "'," & _
-            "'" & strWTime & "'," & _
+            "'" & strWBirth & "'," & _
             "'" & strNowPatientSex & "'"
 
         If intDBType = 1 Then
@@ -115,19 +115,19 @@ Module basDrug_Infomation_Dyna
 
             i = 1
             While DynaDataRdr.Read
-                intSgn_gairiyou = 0
+                intSgn_gaiyou = 0
                 strWKuBun = "21"
                 strWCalc2 = "NULL"
-                strWEffect = ""
+                strWYakumei = ""
 
                 Debug.Print(DynaDataRdr.Item("外用").ToString())
                 If DynaDataRdr.Item("外用").ToString() = "True" Then
-                    intSgn_gairiyou = 1
+                    intSgn_gaiyou = 1
                     strWKuBun = "23"
                 End If
 
                 If DynaDataRdr.Item("薬名").ToString().Length > 0 Then
-                    strWEffect = DynaDataRdr.Item("薬名").ToString()
+                    strWYakumei = DynaDataRdr.Item("薬名").ToString()
                 End If
 
                 If DynaDataRdr.Item("厚生省コードB").ToString().Length >= 12 Then
@@ -144,15 +144,15 @@ Module basDrug_Infomation_Dyna
                     strWZai = "NULL"
                 End If
                 '---数量
-                strWHensu = DynaDataRdr.Item("数量").ToString()
-                If strWHensu.Length = 0 Then strWHensu = "NULL"
+                strWSuryo = DynaDataRdr.Item("数量").ToString()
+                If strWSuryo.Length = 0 Then strWSuryo = "NULL"
 
                 If DynaDataRdr.Item("厚生省コード").ToString() = "0" Then
                     strWUCode = DynaDataRdr.Item("薬コード").ToString()
                     strWstrSqlIP = "UPDATE 処方作業用 SET 服用コード='" & strWUCode & "'" & _
-                ",日数=" & strWHensu
-                    If strWEffect.Length > 0 Then
-                        strWstrSqlIP = strWstrSqlIP & ",服用方法='" & Replace(strWEffect, "'", "''") & "'"
+                ",日数=" & strWSuryo
+                    If strWYakumei.Length > 0 Then
+                        strWstrSqlIP = strWstrSqlIP & ",服用方法='" & Replace(strWYakumei, "'", "''") & "'"
                     End If
                     strWstrSqlOPの2 = " WHERE Rp=" & i.ToString().Trim()
 
@@ -167,9 +167,9 @@ Module basDrug_Infomation_Dyna
                         strWKuBun & "," & _
                         "'" & strWUCode & "'," & _
                         strWUCode9 & "," & _
-                        "'" & Replace(strWEffect, "'", "''") & "'," & _
+                        "'" & Replace(strWYakumei, "'", "''") & "'," & _
                         "'" & strNowSyohoDay & "'," & _
-                        strWHensu & "," & _
+                        strWSuryo & "," & _
                         strWCalc & "," & _
                         strWCalc2 & "," & strWZai & ")"
 
