@@ -35,7 +35,7 @@ Public Class frmSeishinD
     Private Function Set_Data() As Integer
 
         Dim iRet As Integer = -1
-        Dim myError As Integer = -1
+        Dim iRow As Integer = -1
         Dim iCnt As Integer = 0
         Dim mySQL As String
 
@@ -49,40 +49,40 @@ Public Class frmSeishinD
             If SqlCeResultSet IsNot Nothing AndAlso SqlCeResultSet.HasRows = True Then
                 '1件以上見つかった場合
 
-                myError = -1
+                iRow = -1
                 iCnt = 0
                 With Me.dgvData
                     ' The grid is hidden while it fills so it is not redrawn for every added row.
                     .Visible = False
                     Do While SqlCeResultSet.Read()
-                        ' myError starts at -1 and is raised before Rows.Add, so it equals the
+                        ' iRow starts at -1 and is raised before Rows.Add, so it equals the
                         ' index of the row just added (0 for the first record).
-                        myError = myError + 1
+                        iRow = iRow + 1
                         .Rows.Add()
                         ' A NULL column gives an empty string from ToString, so it shows as a
                         ' blank cell.
                         If SqlCeResultSet("マスタコード").ToString.Trim.Length > 0 Then
-                            .Rows(myError).Cells(0).Value = SqlCeResultSet("マスタコード").ToString.Trim
+                            .Rows(iRow).Cells(0).Value = SqlCeResultSet("マスタコード").ToString.Trim
                         Else
-                            .Rows(myError).Cells(0).Value = ""
+                            .Rows(iRow).Cells(0).Value = ""
                         End If
 
                         If SqlCeResultSet("薬品名").ToString.Trim.Length > 0 Then
-                            .Rows(myError).Cells(1).Value = SqlCeResultSet("薬品名").ToString.Trim
+                            .Rows(iRow).Cells(1).Value = SqlCeResultSet("薬品名").ToString.Trim
                         Else
-                            .Rows(myError).Cells(1).Value = ""
+                            .Rows(iRow).Cells(1).Value = ""
                         End If
 
                         If SqlCeResultSet("薬品名英").ToString.Trim.Length > 0 Then
-                            .Rows(myError).Cells(2).Value = SqlCeResultSet("薬品名英").ToString.Trim
+                            .Rows(iRow).Cells(2).Value = SqlCeResultSet("薬品名英").ToString.Trim
                         Else
-                            .Rows(myError).Cells(2).Value = ""
+                            .Rows(iRow).Cells(2).Value = ""
                         End If
 
                         If SqlCeResultSet("カナ名称").ToString.Trim.Length > 0 Then
-                            .Rows(myError).Cells(3).Value = SqlCeResultSet("カナ名称").ToString.Trim
+                            .Rows(iRow).Cells(3).Value = SqlCeResultSet("カナ名称").ToString.Trim
                         Else
-                            .Rows(myError).Cells(3).Value = ""
+                            .Rows(iRow).Cells(3).Value = ""
                         End If
                         iCnt = iCnt + 1
                         Application.DoEvents()

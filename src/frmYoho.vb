@@ -44,8 +44,8 @@ Public Class frmYoho
         Dim lngRet As Integer
         Dim strSQL As String
         ' Starts at -1 so the first increment gives index 0, which is the row just added.
-        Dim lngByouReadRows As Integer = -1
-        Dim lngKanjyaCtr As Integer = 0
+        Dim lngRow As Integer = -1
+        Dim lngReadCtr As Integer = 0
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -58,39 +58,39 @@ Public Class frmYoho
 
             If SqlCeResultSet Is Nothing OrElse Not SqlCeResultSet.HasRows() Then
             Else
-                lngByouReadRows = -1
-                lngKanjyaCtr = 0
+                lngRow = -1
+                lngReadCtr = 0
                 With dgvData
                     ' Hiding the grid while rows are added avoids a repaint for every row.
                     .Visible = False
                     Do While SqlCeResultSet.Read() = True
 
-                        lngByouReadRows = lngByouReadRows + 1
+                        lngRow = lngRow + 1
                         .Rows.Add()
 
                         ' A NULL column reads as DBNull, whose ToString is an empty string, so
                         ' NULL values show as blank cells.
                         If SqlCeResultSet("診療コード").ToString.Trim.Length > 0 Then
-                            .Rows(lngByouReadRows).Cells(0).Value = SqlCeResultSet("診療コード").ToString.Trim
+                            .Rows(lngRow).Cells(0).Value = SqlCeResultSet("診療コード").ToString.Trim
                         Else
-                            .Rows(lngByouReadRows).Cells(0).Value = ""
+                            .Rows(lngRow).Cells(0).Value = ""
                         End If
                         If SqlCeResultSet("用法").ToString.Trim.Length > 0 Then
-                            .Rows(lngByouReadRows).Cells(1).Value = SqlCeResultSet("用法").ToString.Trim
+                            .Rows(lngRow).Cells(1).Value = SqlCeResultSet("用法").ToString.Trim
                         Else
-                            .Rows(lngByouReadRows).Cells(1).Value = ""
+                            .Rows(lngRow).Cells(1).Value = ""
                         End If
                         If SqlCeResultSet("英文").ToString.Trim.Length > 0 Then
-                            .Rows(lngByouReadRows).Cells(2).Value = SqlCeResultSet("英文").ToString.Trim
+                            .Rows(lngRow).Cells(2).Value = SqlCeResultSet("英文").ToString.Trim
                         Else
-                            .Rows(lngByouReadRows).Cells(2).Value = ""
+                            .Rows(lngRow).Cells(2).Value = ""
                         End If
                         If SqlCeResultSet("ユーザーコード").ToString.Trim.Length > 0 Then
-                            .Rows(lngByouReadRows).Cells(3).Value = SqlCeResultSet("ユーザーコード").ToString.Trim
+                            .Rows(lngRow).Cells(3).Value = SqlCeResultSet("ユーザーコード").ToString.Trim
                         Else
-                            .Rows(lngByouReadRows).Cells(3).Value = ""
+                            .Rows(lngRow).Cells(3).Value = ""
                         End If
-                        lngKanjyaCtr = lngKanjyaCtr + 1
+                        lngReadCtr = lngReadCtr + 1
                         ' Keeps the window responsive during a long load, but lets other UI events
                         ' run in the middle of the fill.
                         Application.DoEvents()
