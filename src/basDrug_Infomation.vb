@@ -274,7 +274,7 @@ Module basDrug_Infomation
         Dim intCheck As Integer
         Dim intPatCode, i, intC, intDoctorID, intFolder As Integer
         Dim strA_Wcol, strC_Wcol, strZ_Wcol, strAF_Wcol, strSheetName As String
-        Dim strWork, strDoctor, strFolder, strForderName, strZ, strD_Release As String
+        Dim strWork, strDoctor, strTemplateName, strForderName, strZ, strD_Release As String
         Dim strPDFName As String = ""
         Dim xrp As VBReport.XlsReportCtrl.XlsReportCtrl
 
@@ -308,12 +308,12 @@ Module basDrug_Infomation
             End If
 
             'xls項目設定
-            strFolder = Get_AppPath2() & "\処方箋.xls"
+            strTemplateName = Get_AppPath2() & "\処方箋.xls"
 
             xrp = frmMain.XlsReportCtrl1
 
             'テンプレートをオープン。この後にセル設定や罫線の設置を行う
-            xrp.FileName = strFolder
+            xrp.FileName = strTemplateName
             xrp.Start.File()
 
             'タイトルの設置
