@@ -33,7 +33,6 @@ Public Module basDataGridView
 
             ioFileStream = New System.IO.StreamReader(strFileName, System.Text.Encoding.Default)
             XMLD = New System.Xml.Serialization.XmlSerializer(GetType(ColWidths))
-            ColW = New basDataGridView.ColWidths
             ColW = CType(XMLD.Deserialize(ioFileStream), ColWidths)
 
             ' If the file holds fewer entries than the grid has columns, the indexing throws
